@@ -1,6 +1,6 @@
 Public Class simulation
     'API
-    Private Declare Auto Function searchComName Lib "search_devicemanager.dll" (ByRef comName As String) As Integer
+    Private Declare Auto Function searchComName Lib "search_devicemanager.dll" (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)> ByRef comName As String) As Integer
 
 
     Dim next_motor_power_l As Double                           'モータのパワー
@@ -92,9 +92,9 @@ Public Class simulation
         ax = AX_DEFULT
         file_open_flag = 0
 
-        body(0) = New Bitmap(My.Application.Info.DirectoryPath & "\picture_s\" & "body1.png") '指定されたデータのイメージを作成する
-        body(1) = New Bitmap(My.Application.Info.DirectoryPath & "\picture_s\" & "body2.png") '指定されたデータのイメージを作成する
-        course = New Bitmap(My.Application.Info.DirectoryPath & "\picture_s\" & "course.png") '指定されたデータのイメージを作成する
+        body(0) = New Bitmap(My.Application.Info.DirectoryPath & "/picture_s/" & "body1.png") '指定されたデータのイメージを作成する
+        body(1) = New Bitmap(My.Application.Info.DirectoryPath & "/picture_s/" & "body2.png") '指定されたデータのイメージを作成する
+        course = New Bitmap(My.Application.Info.DirectoryPath & "/picture_s/" & "course.png") '指定されたデータのイメージを作成する
         PictureBox1.Image = course
 
         ini_open()
@@ -501,7 +501,7 @@ Public Class simulation
     End Sub
 
     Private Sub OptionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptionToolStripMenuItem.Click
-        opt.ShowDialog()
+        OptionsForm.ShowDialog()
         picture_box_no_operation_cnt = 30
     End Sub
 
