@@ -63,9 +63,20 @@ Public Class Harness
         Next
     End Sub
 
-    ''' <summary>Runs action while a modal window opened by it is shown; handle gets that window.</summary>
+    ''' <summary>
+    ''' Runs action while a modal window opened by it is shown; handle gets that window. An action that
+    ''' has not ended after 20 s, a window left open or a thread stuck in it, is stopped and fails the test.
+    ''' </summary>
     Public Shared Sub WhileModal(action As Action, handle As Action(Of Form))
         Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim ended As New Threading.ManualResetEvent(False)
+        Dim ui As Threading.Thread = Threading.Thread.CurrentThread
+        Dim stuck As Boolean = False
+        Dim watchdog As New Threading.Thread(Sub()
+                                                 If ended.WaitOne(20000) Then Return
+                                                 stuck = True
+                                                 ui.Abort()
+                                             End Sub) With {.IsBackground = True}
         Dim poll As New Timer() With {.Interval = 50}
         AddHandler poll.Tick, Sub()
                                   For Each f As Form In Application.OpenForms
@@ -77,11 +88,20 @@ Public Class Harness
                                   Next
                               End Sub
         poll.Start()
+        watchdog.Start()
         Try
             action()
+        Catch ex As Threading.ThreadAbortException When stuck
+            Threading.Thread.ResetAbort()
         Finally
+            ended.Set()
             poll.Dispose()
         End Try
+        If stuck Then
+            ' An action that resumes after every error (On Error Resume Next) ends with the abort still pending.
+            If ui.ThreadState.HasFlag(Threading.ThreadState.AbortRequested) Then Threading.Thread.ResetAbort()
+            Throw New TimeoutException("The modal window was still open after 20 s.")
+        End If
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

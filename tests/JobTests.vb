@@ -13,12 +13,33 @@ Public Class JobTests
         GetType(Control).GetMethod(If(move, "OnMouseMove", "OnMouseDown"), BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {args})
     End Sub
 
-    ''' <summary>Opens a file through the program's open dialog, as a user picks it and presses Open.</summary>
+    ''' <summary>
+    ''' Opens a file through the program's open dialog, as a user picks it and presses Open. Mono's dialog
+    ''' makes thumbnails of image files on a thread that holds a lock while it waits for this thread to
+    ''' draw each one; Open waits for the same lock, so pressed meanwhile it would wait for good. It is
+    ''' pressed with that lock held here, taken once the drawing that waits for it is done.
+    ''' </summary>
     Private Shared Sub PickFile(item As ToolStripMenuItem, dialog As OpenFileDialog, file As String)
         dialog.FileName = file
         Harness.WhileModal(Sub() item.PerformClick(),
-                           Sub(d) d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick())
+                           Sub(d)
+                               Dim view = GetType(FileDialog).GetField("mwfFileView", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(dialog)
+                               Dim thumbs = Hidden(view, "thumbCreator")
+                               Dim drawing = If(thumbs Is Nothing, New Object(), Hidden(thumbs, "lockobject"))
+                               While Not Threading.Monitor.TryEnter(drawing, 10)
+                                   Application.DoEvents()
+                               End While
+                               Try
+                                   d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                               Finally
+                                   Threading.Monitor.Exit(drawing)
+                               End Try
+                           End Sub)
     End Sub
+
+    Private Shared Function Hidden(o As Object, field As String) As Object
+        Return o.GetType().GetField(field, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(o)
+    End Function
 
     <Fact>
     Public Sub StartLoadsCourseCarAndSettingsInEvaluationMode()
