@@ -445,8 +445,10 @@ Public Class simulation
 
         ' PictureBox1 auto-sizes to the new image, and its size is the field-out limit used in
         ' Paint.
+        Dim previous As Bitmap = course
         course = New Bitmap(OpenFileDialog1.FileName)
         PictureBox1.Image = course
+        If course IsNot previous Then previous.Dispose()
         mode = 0
         sensor = 0
         timer_cnt1 = 0
@@ -525,6 +527,7 @@ Public Class simulation
         angle_sum = 0
         ay = AY_DEFULT
         ax = AX_DEFULT
+        file_open_flag = 0
 
         sFilename = ""
 
@@ -559,17 +562,22 @@ Public Class simulation
         End Try
 
         ' The two header integers are read and discarded; if they fail to read, the defaults 1 and
-        ' 0 are used instead.
+        ' 0 are used instead. A field that is not a number closes the file and loads nothing more,
+        ' so file_open_flag stays 0.
         Try
             Input(1, i) 'ファイルを読み込む
             Input(1, j)
         Catch ex As System.IO.IOException
             i = 1
             j = 0
+        Catch ex As Exception
+            FileClose(1)
+            Exit Sub
         End Try
 
         ' Each record is seven integers: x, y, type, yes, no, data1, data2. A record that fails to
-        ' read becomes all -1 and is dropped by the range check.
+        ' read becomes all -1 and is dropped by the range check; a field that is not a number ends
+        ' the load as in the header.
         Do Until EOF(1)
             Try
                 Input(1, x) 'ファイルを読み込む
@@ -587,6 +595,9 @@ Public Class simulation
                 block_no = -1
                 block_data1 = -1
                 block_data2 = -1
+            Catch ex As Exception
+                FileClose(1)
+                Exit Sub
             End Try
 
             If 0 <= x And x < 20 And 0 <= y And y < 20 Then
