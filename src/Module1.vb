@@ -6,7 +6,7 @@ Module Module1
     ''' Each name in this list is Integer, and bound 20 gives indices 0 to 20, so every grid holds
     ''' 21 by 21 cells.
     ''' </summary>
-    Public iType(20, 20), iYes(20, 20), CellNoTarget(20, 20), iData1(20, 20), iData2(20, 20) As Integer
+    Public iType(20, 20), iYes(20, 20), iNo(20, 20), iData1(20, 20), iData2(20, 20) As Integer
 
     ''' <summary>
     ''' Equal to the upper bound of the grid arrays above, so keep the two in step.

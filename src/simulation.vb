@@ -188,7 +188,7 @@ Public Class simulation
                 Case 14
                     block_sim_jump_next(iYes(ix, iy))
                 Case 15
-                    block_sim_jump_next(CellNoTarget(ix, iy))
+                    block_sim_jump_next(iNo(ix, iy))
             End Select
             Debug.Print("ix=" & ix & " iy=" & iy)
 
@@ -535,7 +535,7 @@ Public Class simulation
             For j = 0 To 19
                 iType(j, i) = 0                     'ブロックの配列
                 iYes(j, i) = 0
-                CellNoTarget(j, i) = 0
+                iNo(j, i) = 0
                 iData1(j, i) = 0
                 iData2(j, i) = 0
             Next j
@@ -603,7 +603,7 @@ Public Class simulation
             If 0 <= x And x < 20 And 0 <= y And y < 20 Then
                 iType(x, y) = block_type
                 iYes(x, y) = block_yes
-                CellNoTarget(x, y) = block_no
+                iNo(x, y) = block_no
                 iData1(x, y) = block_data1
                 iData2(x, y) = block_data2
             End If
@@ -685,7 +685,7 @@ Public Class simulation
         If work = work2 Then
             block_sim_jump_next(iYes(ix, iy))
         Else
-            block_sim_jump_next(CellNoTarget(ix, iy))
+            block_sim_jump_next(iNo(ix, iy))
         End If
     End Sub
     Private Sub block_sim_motor()
@@ -750,7 +750,7 @@ Public Class simulation
         If ok = 1 Then
             block_sim_jump_next(iYes(ix, iy))
         Else
-            block_sim_jump_next(CellNoTarget(ix, iy))
+            block_sim_jump_next(iNo(ix, iy))
         End If
     End Sub
 

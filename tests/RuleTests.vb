@@ -20,14 +20,14 @@ Public Class RuleTests
     ''' data1, data2), then runs one tick on the first of them.
     ''' </summary>
     Private Function StepFrom(ParamArray blocks As Integer()()) As Point
-        For Each grid In {iType, iYes, CellNoTarget, iData1, iData2}
+        For Each grid In {iType, iYes, iNo, iData1, iData2}
             Array.Clear(grid, 0, grid.Length)
         Next
         iType(2, 3) = DefStart
         For Each b In blocks
             iType(b(0), b(1)) = b(2)
             iYes(b(0), b(1)) = b(3)
-            CellNoTarget(b(0), b(1)) = b(4)
+            iNo(b(0), b(1)) = b(4)
             iData1(b(0), b(1)) = b(5)
             iData2(b(0), b(1)) = b(6)
         Next
