@@ -41,12 +41,12 @@ Partial Class OptionsForm
         Me.Label10 = New System.Windows.Forms.Label()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.Label1 = New System.Windows.Forms.Label()
-        Me.VScrollTextBox_TimerMulBar_TimerMul = New System.Windows.Forms.VScrollBar()
+        Me.VScrollBar_TimerMul = New System.Windows.Forms.VScrollBar()
         Me.TextBox_TimerMul = New System.Windows.Forms.TextBox()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.TextBox_Speed = New System.Windows.Forms.TextBox()
-        Me.VScrollTextBox_Speed = New System.Windows.Forms.VScrollBar()
+        Me.VScrollBar_Speed = New System.Windows.Forms.VScrollBar()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.GroupBox1.SuspendLayout()
@@ -232,16 +232,16 @@ Partial Class OptionsForm
         Me.Label1.TabIndex = 43
         Me.Label1.Text = "スリープブロックの時間倍率"
         '
-        'VScrollTextBox_TimerMulBar_TimerMul
+        'VScrollBar_TimerMul
         '
-        Me.VScrollTextBox_TimerMulBar_TimerMul.LargeChange = 1
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Location = New System.Drawing.Point(202, 172)
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Maximum = 10
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Minimum = 1
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Name = "VScrollTextBox_TimerMulBar_TimerMul"
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Size = New System.Drawing.Size(17, 20)
-        Me.VScrollTextBox_TimerMulBar_TimerMul.TabIndex = 45
-        Me.VScrollTextBox_TimerMulBar_TimerMul.Value = 3
+        Me.VScrollBar_TimerMul.LargeChange = 1
+        Me.VScrollBar_TimerMul.Location = New System.Drawing.Point(202, 172)
+        Me.VScrollBar_TimerMul.Maximum = 10
+        Me.VScrollBar_TimerMul.Minimum = 1
+        Me.VScrollBar_TimerMul.Name = "VScrollBar_TimerMul"
+        Me.VScrollBar_TimerMul.Size = New System.Drawing.Size(17, 20)
+        Me.VScrollBar_TimerMul.TabIndex = 45
+        Me.VScrollBar_TimerMul.Value = 3
         '
         'TextBox_TimerMul
         '
@@ -283,16 +283,16 @@ Partial Class OptionsForm
         Me.TextBox_Speed.Size = New System.Drawing.Size(44, 19)
         Me.TextBox_Speed.TabIndex = 48
         '
-        'VScrollTextBox_Speed
+        'VScrollBar_Speed
         '
-        Me.VScrollTextBox_Speed.LargeChange = 1
-        Me.VScrollTextBox_Speed.Location = New System.Drawing.Point(202, 136)
-        Me.VScrollTextBox_Speed.Maximum = 5
-        Me.VScrollTextBox_Speed.Minimum = 1
-        Me.VScrollTextBox_Speed.Name = "VScrollTextBox_Speed"
-        Me.VScrollTextBox_Speed.Size = New System.Drawing.Size(17, 20)
-        Me.VScrollTextBox_Speed.TabIndex = 49
-        Me.VScrollTextBox_Speed.Value = 5
+        Me.VScrollBar_Speed.LargeChange = 1
+        Me.VScrollBar_Speed.Location = New System.Drawing.Point(202, 136)
+        Me.VScrollBar_Speed.Maximum = 5
+        Me.VScrollBar_Speed.Minimum = 1
+        Me.VScrollBar_Speed.Name = "VScrollBar_Speed"
+        Me.VScrollBar_Speed.Size = New System.Drawing.Size(17, 20)
+        Me.VScrollBar_Speed.TabIndex = 49
+        Me.VScrollBar_Speed.Value = 5
         '
         'Label4
         '
@@ -325,11 +325,11 @@ Partial Class OptionsForm
         Me.ClientSize = New System.Drawing.Size(521, 276)
         Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.VScrollTextBox_Speed)
+        Me.Controls.Add(Me.VScrollBar_Speed)
         Me.Controls.Add(Me.TextBox_Speed)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.VScrollTextBox_TimerMulBar_TimerMul)
+        Me.Controls.Add(Me.VScrollBar_TimerMul)
         Me.Controls.Add(Me.TextBox_TimerMul)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.GroupBox1)
@@ -375,12 +375,12 @@ Partial Class OptionsForm
     Public WithEvents Label10 As System.Windows.Forms.Label
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Public WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents VScrollTextBox_TimerMulBar_TimerMul As System.Windows.Forms.VScrollBar
+    Friend WithEvents VScrollBar_TimerMul As System.Windows.Forms.VScrollBar
     Friend WithEvents TextBox_TimerMul As System.Windows.Forms.TextBox
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents TextBox_Speed As System.Windows.Forms.TextBox
-    Friend WithEvents VScrollTextBox_Speed As System.Windows.Forms.VScrollBar
+    Friend WithEvents VScrollBar_Speed As System.Windows.Forms.VScrollBar
     Public WithEvents Label4 As System.Windows.Forms.Label
     Public WithEvents Label11 As System.Windows.Forms.Label
 End Class

@@ -17,9 +17,9 @@ Public Class OptionsForm
         VScrollBar2.Value = 100 - CInt(sRUN_PWM_L)
         TextBox_TimerMul.Text = CInt(sTimer_mul)
         ' 11 minus the multiplier maps 1–10 onto the bar's 1–10 range in reverse, so 3× gives 8.
-        VScrollTextBox_TimerMulBar_TimerMul.Value = 11 - CInt(sTimer_mul)
+        VScrollBar_TimerMul.Value = 11 - CInt(sTimer_mul)
         TextBox_Speed.Text = CInt(sRacer_speed)
-        VScrollTextBox_Speed.Value = 6 - CInt(sRacer_speed)
+        VScrollBar_Speed.Value = 6 - CInt(sRacer_speed)
         If sSENSOR_NOT = "0" Then
             RadioButton1.Checked = True
         Else
@@ -55,11 +55,11 @@ Public Class OptionsForm
         TextBox_Left.Text = 100 - e.NewValue
     End Sub
 
-    Private Sub VScrollBar_TimerMul_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollTextBox_TimerMulBar_TimerMul.Scroll
+    Private Sub VScrollBar_TimerMul_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar_TimerMul.Scroll
         TextBox_TimerMul.Text = 11 - e.NewValue
     End Sub
 
-    Private Sub VScrollTextBox_Speed_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollTextBox_Speed.Scroll
+    Private Sub VScrollBar_Speed_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles VScrollBar_Speed.Scroll
         TextBox_Speed.Text = 6 - e.NewValue
     End Sub
 
