@@ -157,37 +157,37 @@ Public Class simulation
         ' above, so a countdown set on this tick is first reduced on the next one.
         If mode = 1 Then
             Select Case iType(ix, iy)
-                Case 0
+                Case DefNone
                     block_sim_jump_start()
-                Case 1
+                Case DefStart
                     block_sim_jump_next(iYes(ix, iy))
-                Case 2
+                Case DefNop
                     block_sim_jump_next(iYes(ix, iy))
-                Case 3
+                Case DefLabel
                     block_sim_jump_next(iYes(ix, iy))
-                Case 4
+                Case DefJump
                     block_sim_jump_label()
-                Case 5
+                Case DefSensor
                     block_sim_sensor()
-                Case 6
+                Case DefMotor
                     block_sim_motor()
-                Case 7
+                Case DefTimerSet
                     block_sim_timer_set()
-                Case 8
+                Case DefTimerCheck
                     block_sim_timer_check()
-                Case 9
+                Case DefTimerSleep
                     block_sim_timer_sleep()
-                Case 10
+                Case DefBeep
                     block_sim_jump_next(iYes(ix, iy))
-                Case 11
+                Case DefMicrosw
                     block_sim_jump_next(iYes(ix, iy))
-                Case 12
+                Case DefDipsw
                     block_sim_jump_next(iYes(ix, iy))
-                Case 13
+                Case DefServo
                     block_sim_jump_next(iYes(ix, iy))
-                Case 14
+                Case DefLed
                     block_sim_jump_next(iYes(ix, iy))
-                Case 15
+                Case DefAnalog
                     block_sim_jump_next(iNo(ix, iy))
             End Select
             Debug.Print("ix=" & ix & " iy=" & iy)
@@ -404,7 +404,7 @@ Public Class simulation
                 ' The sign is flipped because screen y grows downward.
                 angle_sum = -Math.Atan((e.Y - ay) / (e.X - ax))
             Else
-                angle_sum = -Math.Atan((e.Y - ay) / (e.X - ax)) + 3.141592653589793
+                angle_sum = -Math.Atan((e.Y - ay) / (e.X - ax)) + Math.PI
             End If
             mouse_x = e.X
             mouse_y = e.Y
@@ -622,7 +622,7 @@ Public Class simulation
 
         For i = 0 To 19
             For j = 0 To 19
-                If iType(j, i) = 1 Then
+                If iType(j, i) = DefStart Then
                     ix = j
                     iy = i
                     Exit Sub
@@ -640,7 +640,7 @@ Public Class simulation
 
         For i = 0 To 19
             For j = 0 To 19
-                If iType(j, i) = 3 And iData1(j, i) = iData1(ix, iy) Then
+                If iType(j, i) = DefLabel And iData1(j, i) = iData1(ix, iy) Then
                     ix = j
                     iy = i
                     Exit Sub
@@ -655,13 +655,13 @@ Public Class simulation
     ''' </summary>
     Private Sub block_sim_jump_next(ByVal yesno As Integer)
         Select Case yesno
-            Case 3
+            Case DefTop
                 iy = iy - 1
-            Case 0
+            Case DefRight
                 ix = ix + 1
-            Case 1
+            Case DefBottom
                 iy = iy + 1
-            Case 2
+            Case DefLeft
                 ix = ix - 1
         End Select
 
