@@ -391,9 +391,6 @@ Public Class simulation
         PictureBox1.Refresh()
     End Sub
     Private Sub PictureBox1_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
-        Static Dim mouse_x As Integer
-        Static Dim mouse_y As Integer
-
         If picture_box_no_operation_cnt <> 0 Then
             Exit Sub
         End If
@@ -406,8 +403,6 @@ Public Class simulation
             Else
                 angle_sum = -Math.Atan((e.Y - ay) / (e.X - ax)) + Math.PI
             End If
-            mouse_x = e.X
-            mouse_y = e.Y
         End If
     End Sub
     Private Sub OpenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenToolStripMenuItem.Click
@@ -785,7 +780,6 @@ Public Class simulation
     End Sub
     Private Sub ini_open()
 
-        Dim di As System.IO.DirectoryInfo
         ' Defaults are set before reading, so a missing or short ini file keeps them for every
         ' value not read.
         sTimer_mul = "3"
@@ -793,7 +787,7 @@ Public Class simulation
         'こちらのフォルダが作成される
         Try
             Debug.Print("Path=" & GetSettingPath())
-            di = System.IO.Directory.CreateDirectory(GetSettingPath())
+            System.IO.Directory.CreateDirectory(GetSettingPath())
         Catch ex As Exception
             Debug.Print("フォルダを作れませんでした Path=" & GetSettingPath())
         End Try
